@@ -241,4 +241,33 @@ Partial Public Class MainForm
             dgv_Update()
         End If
     End Sub
+
+    Private Sub cbxJuni_Click(sender As Object, e As EventArgs) Handles cbxJuni.Click
+        If dgv.RowCount > 0 Then
+            dgv_Update()
+        End If
+    End Sub
+
+    Private Sub btnNext_Click(sender As Object, e As EventArgs) Handles btnNext.Click
+        ' 最後の競技ではそのまま
+        If cmbSelectRace.SelectedIndex < cmbSelectRace.Items.Count - 1 Then
+            cmbSelectRace.SelectedIndex += 1
+        End If
+    End Sub
+
+    Private Sub btnCheckNum_Click(sender As Object, e As EventArgs) Handles btnCheckNum.Click
+        ' 実行！で全試合結果を作るときの枚数。リレーは1結果 nudRelayCount 枚
+        Dim intCount As Integer = 0
+        Dim intSelected As Integer = cmbSelectRace.SelectedIndex
+        For intI = 0 To cmbSelectRace.Items.Count - 1
+            cmbSelectRace.SelectedIndex = intI
+            If CType(cmbSelectRace.SelectedItem, ProCmb).Stc.blnRelay Then
+                intCount += dgv.RowCount * CInt(nudRelayCount.Value)
+            Else
+                intCount += dgv.RowCount
+            End If
+        Next
+        cmbSelectRace.SelectedIndex = intSelected
+        MessageBox.Show("必要枚数は " & intCount & " 枚です。", "必要枚数確認")
+    End Sub
 End Class

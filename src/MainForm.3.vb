@@ -443,6 +443,17 @@ Partial Public Class MainForm
 
     End Sub
 
+    Private Sub btnPrev_Click(sender As Object, e As EventArgs) Handles btnPrev.Click
+        MakeEXE(True)
+    End Sub
+
+    Private Sub rdExPrint_CheckedChanged(sender As Object, e As EventArgs) Handles rdExPrint.CheckedChanged
+        ' 保存先は PDF、Excel、CSV のときだけ使う
+        GroupBox2.Visible = Not rdExPrint.Checked
+        btnSaveFolder.Visible = Not rdExPrint.Checked
+        lblSaveFolder.Visible = Not rdExPrint.Checked
+    End Sub
+
     Private Function SaveFolder(ByVal Kihon As String, ByVal strSyozoku As String, ByVal strProg As String) As String
         Dim strSavefolder As String = Kihon
         If rdSaveTeam.Checked = True Then
@@ -458,6 +469,14 @@ Partial Public Class MainForm
         End If
 
         Return strSavefolder
+    End Function
+
+    ' CSV の1項目。カンマ、ダブルクォート、改行を含むときはダブルクォートで囲み、中のダブルクォートは二重にする。
+    Private Function EncloseDoubleQuotesIfNeed(ByVal field As String) As String
+        If field.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) < 0 Then
+            Return field
+        End If
+        Return """" & field.Replace("""", """""") & """"
     End Function
 
 End Class

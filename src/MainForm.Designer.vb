@@ -1,5 +1,21 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class MainForm
     Inherits System.Windows.Forms.Form
+
+    'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows フォーム デザイナーで必要です。
+    Private components As System.ComponentModel.IContainer
 
     'メモ: 以下のプロシージャは Windows フォーム デザイナーで必要です。
     'Windows フォーム デザイナーを使用して変更できます。  
@@ -791,5 +807,37 @@ Partial Class MainForm
         Me.PerformLayout()
 
     End Sub
+    Friend WithEvents btnQuit As System.Windows.Forms.Button
+    Friend WithEvents btnChangeMDB As System.Windows.Forms.Button
+    Friend WithEvents lblPName As System.Windows.Forms.Label
+    Friend WithEvents lblKaijo As System.Windows.Forms.Label
+    Friend WithEvents lblKaisai As System.Windows.Forms.Label
+    Friend WithEvents lblLine1 As System.Windows.Forms.Label
+    Friend WithEvents btnKFO As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnMakePdf As System.Windows.Forms.Button
+    Friend WithEvents btnHowTo As System.Windows.Forms.Button
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnCheckNum As System.Windows.Forms.Button
+    Friend WithEvents nudRelayCount As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents btnPrev As System.Windows.Forms.Button
+    Friend WithEvents btnSaveFolder As System.Windows.Forms.Button
+    Friend WithEvents btnKakucho As System.Windows.Forms.Button
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents rdClassNo As System.Windows.Forms.RadioButton
+    Friend WithEvents rdClass As System.Windows.Forms.RadioButton
+    Friend WithEvents btnNext As System.Windows.Forms.Button
+    Friend WithEvents nudPrint As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
 
 End Class

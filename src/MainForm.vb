@@ -36,6 +36,71 @@ Partial Public Class MainForm
     Friend WithEvents cbxFinal As System.Windows.Forms.CheckBox
     Friend WithEvents cbxJuni As System.Windows.Forms.CheckBox
 
+    Public Structure stcRC
+        Dim Key As String
+        Dim Exp As String
+        Dim Kojin As Boolean
+        Dim Relay As Boolean
+        Dim row As Integer
+        Dim col As Integer
+    End Structure
+
+    Public Structure stcProgram
+        Dim Uid As Integer
+        Dim Pnum As Integer
+        Dim Kumisuu As Integer
+        Dim blnRelay As Boolean
+        Dim Syumoku As String
+        Dim Kyori As String
+        Dim ClassN As Integer
+        Dim ClassJ As String
+        Dim SexN As Integer
+        Dim SexJ As String
+        Dim Yoketu As String
+        Dim blnYosen As Boolean
+        Dim blnTime As Boolean
+        Dim blnKessyou As Boolean
+        Dim Time As String
+        Dim RDate As Date
+    End Structure
+
+    ' cmbSelectRace の項目。DisplayMember は DisplayString を読む。
+    Public Class ProCmb
+        Public Property DisplayString As String
+        Public Property Stc As stcProgram
+    End Class
+
+    Public Sub New()
+        InitializeComponent()
+        stcKey = New ArrayList
+        aryClass = New ArrayList
+        stcKojin = New ArrayList
+        stcRelay = New ArrayList
+        ' クラス番号をそのまま添字にする
+        ReDim ClassName(255)
+        ' 性別コード 1:男子 2:女子 3:混合
+        strSex = New String() {"", "男子", "女子", "混合"}
+        ' ひな型の作業用コピー(SaveAs は FileFormat 56 の .xls)
+        tempFileName = System.IO.Path.Combine(System.IO.Path.GetTempPath, "競技結果差込印刷_ひな型.xls")
+    End Sub
+
+    ' kijyun の日に満何歳か
+    Public Function GetAge(ByVal birth As Date, ByVal kijyun As Date) As Integer
+        Dim age As Integer = kijyun.Year - birth.Year
+        If kijyun.Month < birth.Month OrElse (kijyun.Month = birth.Month AndAlso kijyun.Day < birth.Day) Then
+            age -= 1
+        End If
+        Return age
+    End Function
+
+    Private Sub KakuchouBtnTextChange()
+        If blnSyozokuKakucho Then
+            btnKakucho.Text = "正式所属名を" & vbCrLf & "編集する"
+        Else
+            btnKakucho.Text = "所属名表示を" & vbCrLf & "拡張する"
+        End If
+    End Sub
+
     Private Sub SetConst()
 
         Dim stc As stcRC
@@ -646,6 +711,41 @@ Partial Public Class MainForm
         frm.Show()
         Me.Close()
 
+    End Sub
+
+    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
+        ' ひな型ファイルが指定されるまで点滅する
+        lblKF.Visible = Not lblKF.Visible
+    End Sub
+
+    Private Sub btnHowTo_Click(sender As Object, e As EventArgs) Handles btnHowTo.Click
+        Dim dlg As New dlgHowTo
+        For Each stc As stcRC In stcKey
+            dlg.tbxKey.AppendText(stc.Key & "　" & stc.Exp & vbCrLf)
+        Next
+        dlg.ShowDialog(Me)
+    End Sub
+
+    Private Sub btnKakucho_Click(sender As Object, e As EventArgs) Handles btnKakucho.Click
+        If blnSyozokuKakucho = False Then
+            ' 所属に正式所属名(50文字まで)の列を追加する
+            Dim cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" &
+                My.Settings.ResultDataFileName & ";Persist Security Info=False")
+            Dim cm As New OleDbCommand("ALTER TABLE 所属 ADD COLUMN 正式所属名 TEXT(50);", cn)
+            cn.Open()
+            cm.ExecuteNonQuery()
+            cn.Close()
+            blnSyozokuKakucho = True
+            Call KakuchouBtnTextChange()
+        End If
+        Dim frm As New EditSyozoku
+        frm.ShowDialog(Me)
+        dgv_Update()
+    End Sub
+
+    Private Sub cbxFinal_Click(sender As Object, e As EventArgs) Handles cbxFinal.Click
+        ' Click は利用者の操作でだけ起きるので、コードからの Checked の設定では読み直さない
+        Call cmbSelectUpdate()
     End Sub
     ''' <summary>
     ''' For 少年A/B, in half-width or full-width letters, the sex goes before the letter. For example,
