@@ -63,6 +63,7 @@ Namespace Microsoft.Office.Interop.Excel
                     Dim src As ISheet = wb.GetSheetAt(i)
                     Dim sheet As Worksheet = book.Sheets.Add()
                     sheet.Name = src.SheetName
+                    sheet.Protected = src.Protect
                     For Each row As IRow In src
                         For Each cell As ICell In row.Cells
                             Dim value As Object = CellValue(cell, cell.CellType)
@@ -435,7 +436,7 @@ Namespace Microsoft.Office.Interop.Excel
                 "<< /Type /Page /Parent 2 0 R /MediaBox [0 0 595 842] /Resources << /Font << /F1 4 0 R >> >> /Contents 5 0 R >>",
                 "<< /Type /Font /Subtype /Type0 /BaseFont /KozMinPr6N-Regular /Encoding /UniJIS-UCS2-H /DescendantFonts [6 0 R] /ToUnicode 8 0 R >>",
                 PdfStream(content.ToString),
-                "<< /Type /Font /Subtype /CIDFontType0 /BaseFont /KozMinPr6N-Regular /CIDSystemInfo << /Registry (Adobe) /Ordering (Japan1) /Supplement 6 >> /FontDescriptor 7 0 R /DW 1000 >>",
+                "<< /Type /Font /Subtype /CIDFontType0 /BaseFont /KozMinPr6N-Regular /CIDSystemInfo << /Registry (Adobe) /Ordering (Japan1) /Supplement 6 >> /FontDescriptor 7 0 R /DW 1000 /W [1 95 500] >>",
                 "<< /Type /FontDescriptor /FontName /KozMinPr6N-Regular /Flags 6 /FontBBox [-437 -340 1147 1317] /ItalicAngle 0 /Ascent 1317 /Descent -349 /CapHeight 742 /StemV 80 >>",
                 PdfStream(toUnicode.ToString)}
             Dim pdf As New StringBuilder("%PDF-1.4" & vbLf)
