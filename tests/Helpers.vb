@@ -76,12 +76,18 @@ Friend Module Helpers
                 If f Is Nothing Then Return
                 seen.Add(f)
                 If failure Is Nothing AndAlso queue.Count > 0 Then
-                    Try
-                        queue.Dequeue()(f)
-                        Return
-                    Catch ex As Exception
-                        failure = ex
-                    End Try
+                    ' Run after this tick, so that a dialog the answer opens gets ticks too.
+                    Dim answer As Action(Of Form) = queue.Dequeue()
+                    f.BeginInvoke(New MethodInvoker(
+                        Sub()
+                            Try
+                                answer(f)
+                            Catch ex As Exception
+                                failure = ex
+                                If f.Modal Then f.DialogResult = DialogResult.Cancel
+                            End Try
+                        End Sub))
+                    Return
                 ElseIf failure Is Nothing AndAlso f.Modal Then
                     failure = New Exception("unexpected dialog " & f.GetType.Name & ": " & f.Text & " " & MessageText(f))
                 End If

@@ -123,7 +123,7 @@ Namespace Microsoft.Office.Interop.Excel
             End If
             For Each sheet As Worksheet In Sheets
                 Dim dest As ISheet = wb.CreateSheet(sheet.Name)
-                For Each kv In sheet.CellData
+                For Each kv In sheet.CellData.Where(Function(c) c.Value.Value IsNot Nothing AndAlso c.Value.Value.ToString <> "")
                     Dim row As IRow = If(dest.GetRow(kv.Key.Row - 1), dest.CreateRow(kv.Key.Row - 1))
                     Dim cell As ICell = row.CreateCell(kv.Key.Column - 1)
                     Dim value As Object = kv.Value.Value
