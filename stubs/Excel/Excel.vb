@@ -4,8 +4,6 @@
 ' not their formatting. The printer, the preview window and the PDF renderer are plain stand-ins:
 ' PrintOut writes the sheet's text to standard output, PrintPreview shows it in a message box and
 ' ExportAsFixedFormat writes it as a one-page PDF.
-Imports System.IO
-Imports System.Text
 Imports NPOI.SS.UserModel
 
 Namespace Microsoft.Office.Interop.Excel
