@@ -1,11 +1,7 @@
 ' The certificate jobs of MainForm on the sample meet: the template scan, then 実行！ and the preview
 ' through the Excel stand-in.
 Public Class CertificateTests
-    Implements IDisposable
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        CloseAll()
-    End Sub
+    Inherits FormTests
 
     <Fact>
     Public Sub Template_of_one_sheet_lists_whole_and_part_keys_and_enables_the_form()

@@ -6,6 +6,15 @@ Imports NPOI.SS.UserModel
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
+' Each test class closes the forms its tests opened and resets the settings.
+Public MustInherit Class FormTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CloseAll()
+    End Sub
+End Class
+
 Friend Module Helpers
 
     ' A fresh folder with swim01.mdb made from stubs/swim01.sql, then extraSql.
@@ -108,17 +117,13 @@ Friend Module Helpers
         Return If(fi Is Nothing, "", CStr(fi.GetValue(f)))
     End Function
 
-    ' Closes a message box with result, keeping its text in texts.
-    Function Answer(result As DialogResult, Optional texts As List(Of String) = Nothing) As Action(Of Form)
+    ' Closes a message box with OK, keeping its text in texts.
+    Function Ok(Optional texts As List(Of String) = Nothing) As Action(Of Form)
         Return Sub(f)
                    Assert.Contains("MessageBox", f.GetType.FullName)
                    If texts IsNot Nothing Then texts.Add(MessageText(f))
-                   f.DialogResult = result
+                   f.DialogResult = DialogResult.OK
                End Sub
-    End Function
-
-    Function Ok(Optional texts As List(Of String) = Nothing) As Action(Of Form)
-        Return Answer(DialogResult.OK, texts)
     End Function
 
     Function Controls(f As Control) As IEnumerable(Of Control)

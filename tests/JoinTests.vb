@@ -1,10 +1,6 @@
 ' The dialogs that MainForm opens: 使い方 (dlgHowTo) and 所属名表示を拡張する (EditSyozoku).
 Public Class JoinTests
-    Implements IDisposable
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        CloseAll()
-    End Sub
+    Inherits FormTests
 
     <Fact>
     Public Sub HowTo_lists_every_key_and_saves_them_to_Excel()

@@ -1,11 +1,7 @@
 ' MainForm as the meet list opens it: the meet, the races and their ranked results, and the
 ' buttons and check boxes that change what it shows.
 Public Class MainFormTests
-    Implements IDisposable
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        CloseAll()
-    End Sub
+    Inherits FormTests
 
     <Fact>
     Public Sub Opens_on_the_meet_with_its_races()

@@ -1,10 +1,6 @@
 ' The rules the certificate jobs rest on: what each key becomes, and SwimLap's laps and splits.
 Public Class RuleTests
-    Implements IDisposable
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        CloseAll()
-    End Sub
+    Inherits FormTests
 
     <Fact>
     Public Sub Every_key_is_replaced_as_WriteExcel_says()

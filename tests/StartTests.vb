@@ -1,10 +1,6 @@
 ' The start through My.Application, and the meet list (frmSelectMDB).
 Public Class StartTests
-    Implements IDisposable
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        CloseAll()
-    End Sub
+    Inherits FormTests
 
     <Fact>
     Public Sub Start_shows_disclaimer_and_splash_then_the_meet_list_and_saves_the_settings_on_exit()

@@ -15,12 +15,10 @@ Namespace Microsoft.Office.Interop.Excel
 
     Public Enum XlSearchDirection
         xlNext = 1
-        xlPrevious = 2
     End Enum
 
     Public Enum XlFixedFormatType
         xlTypePDF = 0
-        xlTypeXPS = 1
     End Enum
 
     Public Class Borders
@@ -38,16 +36,10 @@ Namespace Microsoft.Office.Interop.Excel
 
         Friend ReadOnly Books As New List(Of Workbook)
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return Books.Count
-            End Get
-        End Property
-
         Public Function Add() As Workbook
             Dim book As New Workbook(Me)
             For i As Integer = 1 To 3
-                book.Sheets.Add().Name = "Sheet" & i
+                book.Sheets.Add()
             Next
             Books.Add(book)
             Return book
@@ -190,7 +182,7 @@ Namespace Microsoft.Office.Interop.Excel
                 n += 1
             Loop
             sheet.Owner = Me
-            sheet.SheetName = name
+            sheet.Name = name
             List.Insert(index, sheet)
         End Sub
 
@@ -201,21 +193,10 @@ Namespace Microsoft.Office.Interop.Excel
 
     Public Class Worksheet
         Friend Owner As Sheets
-        Friend SheetName As String = "Sheet1"
         Friend ReadOnly CellData As New SortedDictionary(Of CellKey, CellContent)
         Friend [Protected] As Boolean
 
-        Public Property Name As String
-            Get
-                Return SheetName
-            End Get
-            Set(ByVal value As String)
-                If Owner IsNot Nothing AndAlso Owner.List.Exists(Function(s) s IsNot Me AndAlso String.Equals(s.Name, value, StringComparison.OrdinalIgnoreCase)) Then
-                    Throw New ArgumentException("シート名 """ & value & """ は使われています。")
-                End If
-                SheetName = value
-            End Set
-        End Property
+        Public Property Name As String = "Sheet1"
 
         ' Every cell of the sheet; Cells(row, col) is one cell.
         Public ReadOnly Property Cells As Range
@@ -235,20 +216,17 @@ Namespace Microsoft.Office.Interop.Excel
         End Function
 
         Public Sub Delete()
-            If Owner.List.Count = 1 Then Throw New InvalidOperationException("最後のシートは削除できません。")
             Owner.List.Remove(Me)
             Owner = Nothing
         End Sub
 
         ' A copy of this sheet in After's book, placed after it.
-        Public Sub Copy(Optional ByVal Before As Object = Nothing, Optional ByVal After As Object = Nothing)
-            Dim target As Worksheet = CType(If(After, Before), Worksheet)
+        Public Sub Copy(ByVal After As Worksheet)
             Dim sheet As New Worksheet
             For Each kv In CellData
                 sheet.CellData.Add(kv.Key, kv.Value.Clone())
             Next
-            Dim index As Integer = target.Owner.List.IndexOf(target) + If(After IsNot Nothing, 1, 0)
-            target.Owner.Insert(sheet, index, Name)
+            After.Owner.Insert(sheet, After.Owner.List.IndexOf(After) + 1, Name)
         End Sub
 
         Public Sub Protect()
@@ -366,7 +344,7 @@ Namespace Microsoft.Office.Interop.Excel
         ' coming back round to the start; Nothing where none matches.
         Public Function Find(ByVal What As Object, Optional ByVal After As Object = Nothing, Optional ByVal LookIn As Object = Nothing,
                              Optional ByVal LookAt As Object = Nothing, Optional ByVal SearchOrder As Object = Nothing,
-                             Optional ByVal SearchDirection As Object = Nothing, Optional ByVal MatchCase As Object = Nothing) As Range
+                             Optional ByVal SearchDirection As Object = Nothing) As Range
             Dim lookAtValue As XlLookAt = If(LookAt Is Nothing, XlLookAt.xlPart, CType(LookAt, XlLookAt))
             Dim start As New CellKey(1, 1)
             If After IsNot Nothing Then start = New CellKey(CType(After, Range).Row, CType(After, Range).Column)
