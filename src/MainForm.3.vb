@@ -462,10 +462,14 @@ Partial Public Class MainForm
         If rdSaveSyumoku.Checked = True Then
             strSavefolder = Kihon & strProg & "\"
         End If
-        ' Only PDF output creates the folder; the other outputs need it to exist already. Kihon
-        ' must end with a backslash, and strSyozoku or strProg is used unchanged as a folder name.
+        ' PDF output creates the folder. Excel output creates only Kihon, where each book is saved
+        ' under its folder's name. Kihon must end with a backslash, and strSyozoku or strProg is
+        ' used unchanged as a folder name.
         If My.Computer.FileSystem.DirectoryExists(strSavefolder) = False And rdExPdf.Checked = True Then
             My.Computer.FileSystem.CreateDirectory(strSavefolder)
+        End If
+        If My.Computer.FileSystem.DirectoryExists(Kihon) = False And rdExExcel.Checked = True Then
+            My.Computer.FileSystem.CreateDirectory(Kihon)
         End If
 
         Return strSavefolder

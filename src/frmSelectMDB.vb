@@ -58,10 +58,10 @@ Public Class frmSelectMDB
         Dim SearchStr As String
 
         DataGridView1.Rows.Clear()
-        ' A saved folder that no longer exists falls back to c:\ so GetFiles always has a folder
-        ' to search.
+        ' A saved folder that no longer exists falls back to the root folder (of the current drive
+        ' on Windows) so GetFiles always has a folder to search.
         If Not My.Computer.FileSystem.DirectoryExists(lblSelectedDirectory.Text) Then
-            lblSelectedDirectory.Text = "c:\"
+            lblSelectedDirectory.Text = "\"
         End If
         For Each myMDB In _
             My.Computer.FileSystem.GetFiles(lblSelectedDirectory.Text, FileIO.SearchOption.SearchTopLevelOnly, "swim*.mdb")

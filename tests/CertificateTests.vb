@@ -79,20 +79,23 @@ Public Class CertificateTests
     End Sub
 
     <Fact>
-    Public Sub Excel_writes_a_protected_sheet_per_result_and_replaces_sheets_of_the_same_name()
+    Public Sub Excel_writes_a_book_per_team_in_a_new_save_folder_with_a_protected_sheet_per_result_and_replaces_sheets_of_the_same_name()
         Dim dir As String = MeetFolder()
         Dim main As MainForm = SelectRace(ChooseTemplate(OpenMain(dir), dir, "【氏名】"), 3)
         main.rdExExcel.Checked = True
         main.rdTargetSelect.Checked = True
-        main.rdSaveSame.Checked = True
+        main.rdSaveTeam.Checked = True
         main.dgv.ClearSelection()
         main.dgv.Rows(0).Selected = True
         main.dgv.Rows(2).Selected = True
+        Assert.False(Directory.Exists(Path.Combine(dir, "out")))
         Answering(Sub() main.btnMakePdf.PerformClick(), Ok())
         Answering(Sub() main.btnMakePdf.PerformClick(), Ok())
-        Dim book = Workbook(Path.Combine(dir, "out.xls"))
+        Assert.Equal({"サンプルSC.xls", "やまて水泳部.xls"}, Directory.GetFiles(Path.Combine(dir, "out")).Select(AddressOf Path.GetFileName).OrderBy(Function(n) n).ToArray)
+        Assert.Empty(Directory.GetDirectories(Path.Combine(dir, "out")))
+        Dim book = Workbook(Path.Combine(dir, "out", "やまて水泳部.xls"))
         Dim sheets = Enumerable.Range(0, book.NumberOfSheets).Select(Function(i) book.GetSheetAt(i)).ToList
-        Assert.Equal({"3_1_高橋　花子", "3_3_渡辺　葵"}, sheets.Select(Function(s) s.SheetName).OrderBy(Function(n) n).ToArray)
+        Assert.Equal({"3_3_渡辺　葵"}, sheets.Select(Function(s) s.SheetName).ToArray)
         Assert.All(sheets, Sub(s) Assert.True(s.Protect))
         Assert.Equal("渡辺　葵", book.GetSheet("3_3_渡辺　葵").GetRow(1).GetCell(1).StringCellValue)
     End Sub

@@ -4,8 +4,16 @@ Public Class StartTests
 
     <Fact>
     Public Sub Start_shows_disclaimer_and_splash_then_the_meet_list_and_saves_the_settings_on_exit()
+        ' A first start: no settings saved yet (Mono keeps them in a folder named after the test
+        ' assembly). It runs in the meet's folder, as the README's start does, with ResultFile
+        ' left at its default ".".
+        For Each config As String In Directory.GetFiles(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "user.config", SearchOption.AllDirectories)
+            If config.Contains("/Tests_") Then File.Delete(config)
+        Next
+        My.MySettings.Default.Reload()
         Dim dir As String = MeetFolder()
-        My.MySettings.Default.ResultFile = dir
+        Dim started As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = dir
         Dim splash As Boolean
         Answering(Sub() My.MyProject.Application.Run(New String() {}),
                   Sub(f)
@@ -20,12 +28,23 @@ Public Class StartTests
                       UserClick(main.cbxFinal)
                       main.btnQuit.PerformClick()
                   End Sub)
+        Environment.CurrentDirectory = started
         Assert.True(splash)
-        ' What the next start reads.
-        Dim saved As New My.MySettings
-        Assert.Equal(dir, saved.ResultFile)
-        Assert.Equal(Path.Combine(dir, "swim01.mdb"), saved.ResultDataFileName)
-        Assert.False(saved.ViewFinal)
+        ' What the next start reads, the values left at their defaults included.
+        My.MySettings.Default.Reload()
+        Assert.Equal(".", My.MySettings.Default.ResultFile)
+        Assert.Equal(Path.Combine(dir, "swim01.mdb"), My.MySettings.Default.ResultDataFileName)
+        Assert.False(My.MySettings.Default.ViewFinal)
+        Assert.True(My.MySettings.Default.CJuni)
+    End Sub
+
+    <Fact>
+    Public Sub Meet_list_on_a_saved_folder_that_no_longer_exists_opens_on_the_root_folder()
+        My.MySettings.Default.ResultFile = Path.Combine(Path.GetTempPath, Guid.NewGuid.ToString("N"))
+        Dim list As New frmSelectMDB
+        list.Show()
+        Assert.Equal("\", list.lblSelectedDirectory.Text)
+        Assert.Equal(0, list.DataGridView1.RowCount)
     End Sub
 
     <Fact>

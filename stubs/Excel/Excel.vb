@@ -382,11 +382,14 @@ Namespace Microsoft.Office.Interop.Excel
         End Function
     End Class
 
-    ' Writes a one-page PDF of text lines. Japanese text goes through the predefined CMap
-    ' UniJIS-UCS2-H with a non-embedded Adobe-Japan1 font; a ToUnicode map gives the text back.
+    ' Writes a one-page PDF of text lines, all of them on the page. Japanese text goes through the
+    ' predefined CMap UniJIS-UCS2-H with a non-embedded Adobe-Japan1 font; a ToUnicode map gives the
+    ' text back.
     Friend Module Pdf
         Public Sub Write(ByVal fileName As String, ByVal lines As List(Of String))
-            Dim content As New StringBuilder("BT /F1 11 Tf 14 TL 40 800 Td" & vbLf)
+            ' Lines of 14 points, closer and smaller when more would pass the foot of the page.
+            Dim lead As Double = Math.Min(14, 780 / lines.Count)
+            Dim content As New StringBuilder(String.Format(Globalization.CultureInfo.InvariantCulture, "BT /F1 {0:0.##} Tf {1:0.##} TL 40 800 Td", lead * 11 / 14, lead) & vbLf)
             For Each line As String In lines
                 content.Append("<")
                 For Each ch As Char In line
