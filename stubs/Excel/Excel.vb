@@ -382,9 +382,8 @@ Namespace Microsoft.Office.Interop.Excel
         End Function
     End Class
 
-    ' Writes a one-page PDF of text lines, all of them on the page. Japanese text goes through the
-    ' predefined CMap UniJIS-UCS2-H with a non-embedded Adobe-Japan1 font; a ToUnicode map gives the
-    ' text back.
+    ' Writes a one-page PDF of text lines. Japanese text goes through the predefined CMap
+    ' UniJIS-UCS2-H with a non-embedded Adobe-Japan1 font; a ToUnicode map gives the text back.
     Friend Module Pdf
         Public Sub Write(ByVal fileName As String, ByVal lines As List(Of String))
             ' Lines of 14 points, closer and smaller when more would pass the foot of the page.
