@@ -48,10 +48,11 @@ Partial Public Class MainForm
             ' that count plus one, so ties share a rank and the next rank is skipped: times 30.1,
             ' 30.5, 30.5, 31.0 give ranks 1, 2, 2, 4.
             W_ = "(SELECT Count(T1.[ゴール]) AS ゴールのカウント FROM 記録マスター AS T1 WHERE (((T1.事由入力ステータス)=0) AND T1.[ゴール]<>'' AND ((T1.UID)=記録マスター.UID) AND ((T1.クラス番号)=記録マスター.クラス番号) AND ((T1.[ゴール])<記録マスター.ゴール)))"
-            ' Sorts by class, then by ゴール, so each class's ranks run in order. Both the rank and
+            ' Sorts by the result's class number (the table of the query without the class join
+            ' too), then by ゴール, so each class's ranks run in order. Both the rank and
             ' the sort compare ゴール as text, so they follow time order only while all times share
             ' one width and format.
-            OrderBy = "ORDER BY [クラス].番号,記録マスター.[ゴール];"
+            OrderBy = "ORDER BY 記録マスター.[クラス番号],記録マスター.[ゴール];"
         Else
             W_ = "(SELECT Count(T1.[ゴール]) AS ゴールのカウント FROM 記録マスター AS T1 WHERE (((T1.事由入力ステータス)=0) AND T1.[ゴール]<>'' AND ((T1.UID)=記録マスター.UID) AND ((T1.[ゴール])<記録マスター.ゴール)))"
             OrderBy = "ORDER BY 記録マスター.[ゴール];"
@@ -96,6 +97,7 @@ Partial Public Class MainForm
 
 
             adapterAcc.Fill(tblAcc)
+            ConAcc.Close()
 
             ' Clearing DataSource first makes the grid rebuild its columns, because relay and
             ' individual races have different column sets.
@@ -165,6 +167,7 @@ Partial Public Class MainForm
             End If
 
             adapterAcc.Fill(tblAcc)
+            ConAcc.Close()
 
             dgv.DataSource = Nothing
             dgv.DataSource = tblAcc
@@ -284,19 +287,40 @@ Partial Public Class MainForm
                 Dim FilePathR As String = lblSaveFolder.Text & "Relay.csv"
                 Dim srR As New System.IO.StreamWriter(FilePathR, False, enc)
 
-                If rdTargetAll.Checked = True Then
-                    For intI = 0 To cmbSelectRace.Items.Count - 1
-                        ' Rows are read from the grid, not the database, so the grid must already
-                        ' hold the newly selected race when DataSource is read below. The last
-                        ' race stays selected after the loop.
-                        cmbSelectRace.SelectedIndex = intI
+                ' The files are closed, and what was written kept, even when a row fails.
+                Try
+                    If rdTargetAll.Checked = True Then
+                        For intI = 0 To cmbSelectRace.Items.Count - 1
+                            ' Rows are read from the grid, not the database, so the grid must already
+                            ' hold the newly selected race when DataSource is read below. The last
+                            ' race stays selected after the loop.
+                            cmbSelectRace.SelectedIndex = intI
+                            Dim selectCmb As ProCmb = CType(cmbSelectRace.SelectedItem, ProCmb)
+                            Dim stc As stcProgram = selectCmb.Stc
+                            Dim dt As DataTable = CType(dgv.DataSource, DataTable)
+                            Dim colCount As Integer = dt.Columns.Count
+                            Dim colCountMin1 As Integer = colCount - 1
+                            ' Called for every race, but it writes only the first time for each file.
+                            WriteHedder(stc, colCount, srK, srR, dt)
+                            For Each dgvrow As DataGridViewRow In dgv.Rows
+                                If stc.blnRelay = True Then
+                                    WriteCSV(srR, dgvrow, colCount)
+                                Else
+                                    WriteCSV(srK, dgvrow, colCount)
+                                End If
+                            Next
+                        Next
+                    End If
+                    If rdTargetRace.Checked = True Then
                         Dim selectCmb As ProCmb = CType(cmbSelectRace.SelectedItem, ProCmb)
                         Dim stc As stcProgram = selectCmb.Stc
+
                         Dim dt As DataTable = CType(dgv.DataSource, DataTable)
                         Dim colCount As Integer = dt.Columns.Count
                         Dim colCountMin1 As Integer = colCount - 1
-                        ' Called for every race, but it writes only the first time for each file.
                         WriteHedder(stc, colCount, srK, srR, dt)
+                        selectCmb = CType(cmbSelectRace.SelectedItem, ProCmb)
+                        stc = selectCmb.Stc
                         For Each dgvrow As DataGridViewRow In dgv.Rows
                             If stc.blnRelay = True Then
                                 WriteCSV(srR, dgvrow, colCount)
@@ -304,48 +328,31 @@ Partial Public Class MainForm
                                 WriteCSV(srK, dgvrow, colCount)
                             End If
                         Next
-                    Next
-                End If
-                If rdTargetRace.Checked = True Then
-                    Dim selectCmb As ProCmb = CType(cmbSelectRace.SelectedItem, ProCmb)
-                    Dim stc As stcProgram = selectCmb.Stc
+                    End If
+                    If rdTargetSelect.Checked = True Then
+                        Dim selectCmb As ProCmb = CType(cmbSelectRace.SelectedItem, ProCmb)
+                        Dim stc As stcProgram = selectCmb.Stc
 
-                    Dim dt As DataTable = CType(dgv.DataSource, DataTable)
-                    Dim colCount As Integer = dt.Columns.Count
-                    Dim colCountMin1 As Integer = colCount - 1
-                    WriteHedder(stc, colCount, srK, srR, dt)
-                    selectCmb = CType(cmbSelectRace.SelectedItem, ProCmb)
-                    stc = selectCmb.Stc
-                    For Each dgvrow As DataGridViewRow In dgv.Rows
-                        If stc.blnRelay = True Then
-                            WriteCSV(srR, dgvrow, colCount)
-                        Else
-                            WriteCSV(srK, dgvrow, colCount)
-                        End If
-                    Next
-                End If
-                If rdTargetSelect.Checked = True Then
-                    Dim selectCmb As ProCmb = CType(cmbSelectRace.SelectedItem, ProCmb)
-                    Dim stc As stcProgram = selectCmb.Stc
-
-                    Dim dt As DataTable = CType(dgv.DataSource, DataTable)
-                    Dim colCount As Integer = dt.Columns.Count
-                    Dim colCountMin1 As Integer = colCount - 1
-                    WriteHedder(stc, colCount, srK, srR, dt)
-                    selectCmb = CType(cmbSelectRace.SelectedItem, ProCmb)
-                    stc = selectCmb.Stc
-                    ' SelectedRows come in the collection's order, which is not necessarily rank
-                    ' order.
-                    For Each dgvrow As DataGridViewRow In dgv.SelectedRows
-                        If stc.blnRelay = True Then
-                            WriteCSV(srR, dgvrow, colCount)
-                        Else
-                            WriteCSV(srK, dgvrow, colCount)
-                        End If
-                    Next
-                End If
-                srK.Close()
-                srR.Close()
+                        Dim dt As DataTable = CType(dgv.DataSource, DataTable)
+                        Dim colCount As Integer = dt.Columns.Count
+                        Dim colCountMin1 As Integer = colCount - 1
+                        WriteHedder(stc, colCount, srK, srR, dt)
+                        selectCmb = CType(cmbSelectRace.SelectedItem, ProCmb)
+                        stc = selectCmb.Stc
+                        ' SelectedRows come in the collection's order, which is not necessarily rank
+                        ' order.
+                        For Each dgvrow As DataGridViewRow In dgv.SelectedRows
+                            If stc.blnRelay = True Then
+                                WriteCSV(srR, dgvrow, colCount)
+                            Else
+                                WriteCSV(srK, dgvrow, colCount)
+                            End If
+                        Next
+                    End If
+                Finally
+                    srK.Close()
+                    srR.Close()
+                End Try
 
                 MessageBox.Show("保存しました")
 

@@ -443,13 +443,14 @@ Partial Public Class MainForm
                     '存在しない新規ファイルのとき
 
                     Try
-                        ' These are the default sheets of a new workbook. The first missing name
-                        ' throws and skips the remaining deletions.
-                        objSheet = CType(wb.Sheets("Sheet3"), Excel.Worksheet)
+                        ' These are the default sheets of a new workbook, one or three by the
+                        ' Excel version. Sheet1 goes first, so the first missing name throws only
+                        ' once the sheets that exist are gone.
+                        objSheet = CType(wb.Sheets("Sheet1"), Excel.Worksheet)
                         objSheet.Delete()
                         objSheet = CType(wb.Sheets("Sheet2"), Excel.Worksheet)
                         objSheet.Delete()
-                        objSheet = CType(wb.Sheets("Sheet1"), Excel.Worksheet)
+                        objSheet = CType(wb.Sheets("Sheet3"), Excel.Worksheet)
                         objSheet.Delete()
                     Catch ex As Exception
 

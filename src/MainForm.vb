@@ -542,7 +542,7 @@ Partial Public Class MainForm
 
         blnExistClass = CType(dr1("クラス分け"), Boolean)
 
-        intNoOfYosen = dr1("使用水路決勝")
+        intNoOfYosen = dr1("使用水路予選")
         intNoOfFinal = dr1("使用水路決勝")
         intNoOfTime = dr1("使用水路タイム決勝")
         ' The number of lanes to handle is the largest of the lane settings, so races of every

@@ -79,7 +79,9 @@ Public Class SwimLap
             Dim L2 As String
             L1 = _Lap.Item(CStr(K1))
             L2 = _Lap.Item(CStr(k2))
-            If L1 = "        " Or L2 = "        " Then
+            ' A blank field, or the empty one past the end of a short lap string, has no time.
+            ' Mark 0 has no entry (Nothing) and stays the start at zero, as in Lapdiff.
+            If L1 = "        " Or L2 = "        " Or "".Equals(L1) Or "".Equals(L2) Then
                 Return 0.0
             End If
             ' No swap here, so K1 must be the later mark or the result is negative.

@@ -19,7 +19,7 @@ Public Class dlgHowTo
         Dim xlBooks As Microsoft.Office.Interop.Excel.Workbooks
         Dim xlBook As Microsoft.Office.Interop.Excel.Workbook
         Dim xlSheets As Microsoft.Office.Interop.Excel.Sheets
-        Dim xlSheet As Microsoft.Office.Interop.Excel.Worksheet = New Microsoft.Office.Interop.Excel.Worksheet
+        Dim xlSheet As Microsoft.Office.Interop.Excel.Worksheet
         Dim xlCell As Microsoft.Office.Interop.Excel.Range
         Dim xlBorder As Microsoft.Office.Interop.Excel.Borders
 
@@ -46,15 +46,16 @@ Public Class dlgHowTo
 
         Dim xlDelSheet As Microsoft.Office.Interop.Excel.Worksheet
 
-        ' Sheet3 to Sheet1 are removed in turn. A missing name throws, and the catch skips the
-        ' remaining deletions. The added sheet stays, so Excel never has to delete its last sheet.
+        ' Sheet1 to Sheet3 are removed in turn, so a new book of one sheet has lost it when the
+        ' missing Sheet2 throws and the catch skips the rest. The added sheet stays, so Excel never
+        ' has to delete its last sheet.
         Try
             '空白の"Sheet1"～"Sheet3"というシートを削除する              
-            xlDelSheet = xlBook.Sheets("Sheet3")
+            xlDelSheet = xlBook.Sheets("Sheet1")
             xlDelSheet.Delete()
             xlDelSheet = xlBook.Sheets("Sheet2")
             xlDelSheet.Delete()
-            xlDelSheet = xlBook.Sheets("Sheet1")
+            xlDelSheet = xlBook.Sheets("Sheet3")
             xlDelSheet.Delete()
         Catch ex As Exception
         End Try

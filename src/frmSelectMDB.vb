@@ -25,7 +25,7 @@ Public Class frmSelectMDB
 
         FolderBrowserDialog1.SelectedPath = lblSelectedDirectory.Text
         bntResult = FolderBrowserDialog1.ShowDialog
-        If bntResult <> Windows.Forms.DialogResult.None Then
+        If bntResult = Windows.Forms.DialogResult.OK Then
             lblSelectedDirectory.Text = FolderBrowserDialog1.SelectedPath
             My.Settings.ResultFile = FolderBrowserDialog1.SelectedPath
         End If
@@ -69,32 +69,36 @@ Public Class frmSelectMDB
             ' pass before its connection string can be changed.
             cn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & _
                 myMDB & " ;Persist Security Info=False"
-            cn.Open()
-            com = cn.CreateCommand
-            com.CommandText = "SELECT 大会設定.* FROM 大会設定"
-            dr = com.ExecuteReader()
-            If dr.HasRows Then
-                dr.Read()
-                ' Only a file whose first 大会設定 row has a meet name and whose two characters before
-                ' the last dot are numeric is listed; swim07.mdb gives 7, shown as "07".
-                If (dr.Item("大会名１").ToString.Length > 0) And IsNumeric(myMDB.Substring(myMDB.LastIndexOf(".") - 2, 2)) Then
-                    dat = CInt(myMDB.Substring(myMDB.LastIndexOf(".") - 2, 2))
-                    If dr.Item("始期間") = dr.Item("終期間") Then
-                        SearchStr = CDate(dr.Item("始期間")).ToString("D")
-                    Else
-                        SearchStr = CDate(dr.Item("始期間")).ToString("D") & "～" & CDate(dr.Item("終期間")).ToString("M")
+            ' A file without the meet settings throws; its connection is closed all the same.
+            Try
+                cn.Open()
+                com = cn.CreateCommand
+                com.CommandText = "SELECT 大会設定.* FROM 大会設定"
+                dr = com.ExecuteReader()
+                If dr.HasRows Then
+                    dr.Read()
+                    ' Only a file whose first 大会設定 row has a meet name and whose two characters before
+                    ' the last dot are numeric is listed; swim07.mdb gives 7, shown as "07".
+                    If (dr.Item("大会名１").ToString.Length > 0) And IsNumeric(myMDB.Substring(myMDB.LastIndexOf(".") - 2, 2)) Then
+                        dat = CInt(myMDB.Substring(myMDB.LastIndexOf(".") - 2, 2))
+                        If dr.Item("始期間") = dr.Item("終期間") Then
+                            SearchStr = CDate(dr.Item("始期間")).ToString("D")
+                        Else
+                            SearchStr = CDate(dr.Item("始期間")).ToString("D") & "～" & CDate(dr.Item("終期間")).ToString("M")
+                        End If
+                        Try
+                            DataGridView1.Rows.Add(dat.ToString("00"), dr.Item("大会名１").ToString, SearchStr, myMDB)
+                            Application.DoEvents()
+                        Catch Ex As Exception
+                            dr.Close()
+                            cn.Close()
+                        End Try
                     End If
-                    Try
-                        DataGridView1.Rows.Add(dat.ToString("00"), dr.Item("大会名１").ToString, SearchStr, myMDB)
-                        Application.DoEvents()
-                    Catch Ex As Exception
-                        dr.Close()
-                        cn.Close()
-                    End Try
                 End If
-            End If
-            dr.Close()
-            cn.Close()
+                dr.Close()
+            Finally
+                cn.Close()
+            End Try
         Next
         ' Numbers are zero-padded to two digits, so this text sort matches numeric order for 0 to
         ' 99.

@@ -68,7 +68,8 @@ Namespace Global.System.Data.OleDb
         End Function
 
         Public Function ExecuteReader() As OleDbDataReader
-            Return New OleDbDataReader(ToSqlite().ExecuteReader())
+            Dim cmd As SqliteCommand = ToSqlite()
+            Return New OleDbDataReader(cmd.ExecuteReader(), cmd)
         End Function
 
         Public Function ExecuteNonQuery() As Integer
@@ -80,9 +81,11 @@ Namespace Global.System.Data.OleDb
 
     Public Class OleDbDataReader
         Private ReadOnly _reader As SqliteDataReader
+        Private ReadOnly _command As SqliteCommand
 
-        Friend Sub New(ByVal reader As SqliteDataReader)
+        Friend Sub New(ByVal reader As SqliteDataReader, ByVal command As SqliteCommand)
             _reader = reader
+            _command = command
         End Sub
 
         Public ReadOnly Property HasRows As Boolean
@@ -107,8 +110,10 @@ Namespace Global.System.Data.OleDb
             Return _reader.Read()
         End Function
 
+        ' The command goes with the reader, so that closing the connection releases the file.
         Public Sub Close()
             _reader.Close()
+            _command.Dispose()
         End Sub
     End Class
 
@@ -127,7 +132,10 @@ Namespace Global.System.Data.OleDb
             If HasBuilder Then
                 Dim builder As New SqliteCommandBuilder(_adapter)
             End If
-            Return _adapter.Fill(dataTable)
+            Fill = _adapter.Fill(dataTable)
+            ' Update needs the command only with a builder; else it goes, so that closing the
+            ' connection releases the file.
+            If Not HasBuilder Then _adapter.SelectCommand.Dispose()
         End Function
 
         Public Function Update(ByVal dataTable As DataTable) As Integer

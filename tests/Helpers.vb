@@ -203,6 +203,15 @@ Friend Module Helpers
         Return System.Text.RegularExpressions.Regex.Replace(output, "\s+", " ")
     End Function
 
+    ' How many of this process's open files are file (the links in /proc/PID/fd).
+    Function OpenHandles(file As String) As Integer
+        Dim p As Process = Process.Start(New ProcessStartInfo("find", "/proc/" & Process.GetCurrentProcess.Id & "/fd -lname """ & file & """") With {
+            .UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim output As String = p.StandardOutput.ReadToEnd
+        p.WaitForExit()
+        Return output.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Length
+    End Function
+
     Function Workbook(file As String) As IWorkbook
         Using fs As New FileStream(file, FileMode.Open, FileAccess.Read)
             Return WorkbookFactory.Create(fs)

@@ -17,8 +17,11 @@ Public Class MainFormTests
 
     <Fact>
     Public Sub Results_are_ranked_with_ties_and_leave_out_DNS_and_empty_times()
-        Dim main As MainForm = SelectRace(OpenMain(MeetFolder()), 2)
+        Dim dir As String = MeetFolder()
+        Dim main As MainForm = SelectRace(OpenMain(dir), 2)
         Assert.Equal({"山田　一郎", "鈴木　二郎"}, GridColumn(main, "氏名"))
+        ' each refresh closes its connection to the meet's file
+        Assert.Equal(0, OpenHandles(Path.Combine(dir, "swim01.mdb")))
         Assert.False(main.dgv.Columns("性別").Visible)
 
         SelectRace(main, 5)
@@ -39,8 +42,8 @@ Public Class MainFormTests
 
     <Fact>
     Public Sub Ranks_follow_the_class_choice_and_the_places_choice()
-        Dim main As MainForm = SelectRace(OpenMain(MeetFolder(
-            "INSERT INTO 記録マスター (UID,選手番号,クラス番号,事由入力ステータス,ゴール) VALUES (3,4,1,0,' 1:14.00');")), 3)
+        Dim extra As String = "INSERT INTO 記録マスター (UID,選手番号,クラス番号,事由入力ステータス,ゴール) VALUES (3,4,1,0,' 1:14.00');"
+        Dim main As MainForm = SelectRace(OpenMain(MeetFolder(extra)), 3)
         Assert.True(main.cbxJuni.Visible)
         Assert.Equal({"1", "1", "1", "3"}, GridColumn(main, "順位"))
         Assert.Equal({"少年A", "少年B", "少年B", "少年B"}, GridColumn(main, "クラス名称"))
@@ -51,6 +54,15 @@ Public Class MainFormTests
         Assert.Equal({"1", "2", "2", "4"}, GridColumn(main, "順位"))
         main.cmbMaxJ.SelectedItem = "1"
         Assert.Equal({"1"}, GridColumn(main, "順位"))
+
+        ' A meet without classes, with the box checked as a saved setting leaves it: ranks per
+        ' class number.
+        main.Close()
+        main = OpenMain(MeetFolder(extra & "UPDATE 大会設定 SET クラス分け=0;"))
+        Assert.False(main.cbxJuni.Visible)
+        main.cbxJuni.Checked = True
+        SelectRace(main, 3)
+        Assert.Equal({"1", "1", "1", "3"}, GridColumn(main, "順位"))
     End Sub
 
     <Fact>

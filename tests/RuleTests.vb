@@ -66,5 +66,7 @@ Public Class RuleTests
         Assert.Equal(" 6:57.50", lap.Lapdiff(100, 525))
         Assert.Equal("******", lap.Lapdiff(25, 50))
         Assert.Equal("******", lap.Lapdiff(100, 150))
+        ' in seconds: 550 m lies past the end of the second string, so it has no time
+        Assert.Equal({30.0, 0.0}, {lap.LapDiffCent(50, 0), lap.LapDiffCent(550, 525)})
     End Sub
 End Class
