@@ -48,8 +48,8 @@ Partial Public Class MainForm
             ' that count plus one, so ties share a rank and the next rank is skipped: times 30.1,
             ' 30.5, 30.5, 31.0 give ranks 1, 2, 2, 4.
             W_ = "(SELECT Count(T1.[ゴール]) AS ゴールのカウント FROM 記録マスター AS T1 WHERE (((T1.事由入力ステータス)=0) AND T1.[ゴール]<>'' AND ((T1.UID)=記録マスター.UID) AND ((T1.クラス番号)=記録マスター.クラス番号) AND ((T1.[ゴール])<記録マスター.ゴール)))"
-            ' Sorts by the result's class number (the table of the query without the class join
-            ' too), then by ゴール, so each class's ranks run in order. Both the rank and
+            ' Sorts by the result's クラス番号, which the queries with and without the class join
+            ' both have, then by ゴール, so each class's ranks run in order. Both the rank and
             ' the sort compare ゴール as text, so they follow time order only while all times share
             ' one width and format.
             OrderBy = "ORDER BY 記録マスター.[クラス番号],記録マスター.[ゴール];"
