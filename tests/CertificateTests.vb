@@ -1,4 +1,4 @@
-' The certificate jobs of MainForm on the sample meet: the template scan, then 実行！ and the preview
+' MainForm's certificates on the sample meet: the template scan, then 実行！ and the preview
 ' through the Excel stand-in.
 Public Class CertificateTests
     Inherits FormTests

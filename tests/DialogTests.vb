@@ -1,5 +1,5 @@
 ' The dialogs that MainForm opens: 使い方 (dlgHowTo) and 所属名表示を拡張する (EditSyozoku).
-Public Class JoinTests
+Public Class DialogTests
     Inherits FormTests
 
     <Fact>

@@ -1,4 +1,4 @@
-' The rules the certificate jobs rest on: what each key becomes, and SwimLap's laps and splits.
+' The rules the certificates rest on: what each key becomes, and SwimLap's laps and splits.
 Public Class RuleTests
     Inherits FormTests
 
