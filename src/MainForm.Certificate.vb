@@ -32,8 +32,8 @@ Partial Public Class MainForm
             stcfile = pnum & "_" & pjsex & pjkyori.ToString.Trim & pjsyumoku
         End If
 
-        ' Output is grouped into one folder per affiliation.
-        Dim pdffolder As String = SaveFolder(lblSaveFolder.Text, dtr.Cells("所属").Value.ToString, stcfile)
+        ' One folder per affiliation or per race, or the save folder itself, as chosen.
+        Dim destfolder As String = SaveFolder(lblSaveFolder.Text, dtr.Cells("所属").Value.ToString, stcfile)
 
         Dim arrstcrc As ArrayList = stcKojin
         ' A relay uses the relay sheet and placeholder list. Otherwise the individual ones are
@@ -311,10 +311,9 @@ Partial Public Class MainForm
                 '!!!Find　エクセルスタイルをキーに設定を解除できる
                 Dim rngx As Excel.Range = g_ws.Cells.Find(What:=rcItem.Key, LookAt:=Excel.XlLookAt.xlWhole)
                 ' FindNext wraps around the sheet without end, so the first match's position is
-                ' kept and the loop stops when FindNext returns to it. keicol holds the row and
-                ' keirow the column.
-                Dim keicol As Integer = rngx.Row
-                Dim keirow As Integer = rngx.Column
+                ' kept and the loop stops when FindNext returns to it.
+                Dim keirow As Integer = rngx.Row
+                Dim keicol As Integer = rngx.Column
                 Dim rng As Excel.Range
                 rng = g_ws.Cells.Find(What:=rcItem.Key, LookAt:=Excel.XlLookAt.xlWhole)
                 Do
@@ -329,7 +328,7 @@ Partial Public Class MainForm
 
                     End Try
 
-                Loop Until rng Is Nothing OrElse (rng.Row = keicol And rng.Column = keirow)
+                Loop Until rng Is Nothing OrElse (rng.Row = keirow And rng.Column = keicol)
 
             End If
             Try
@@ -366,11 +365,11 @@ Partial Public Class MainForm
 
             If rdExPdf.Checked = True Then
                 If stcpro.blnRelay = True Then
-                    strDesFileName = pdffolder & stcfile &
+                    strDesFileName = destfolder & stcfile &
                     "_" & dtr.Cells("順位").Value.ToString &
             "_" & dtr.Cells("チーム名").Value.ToString & "(" & dtr.Cells("所属").Value.ToString & ").pdf"
                 Else
-                    strDesFileName = pdffolder & stcfile &
+                    strDesFileName = destfolder & stcfile &
                 "_" & dtr.Cells("順位").Value.ToString &
         "_" & dtr.Cells("氏名").Value.ToString & "(" & dtr.Cells("所属").Value.ToString & ").pdf"
                 End If
@@ -388,9 +387,9 @@ Partial Public Class MainForm
                 Dim ExistBook As Boolean = True
 
                 Dim bookName As String
-                ' pdffolder ends with one separator character. Dropping it names the workbook
+                ' destfolder ends with one separator character. Dropping it names the workbook
                 ' after the folder, e.g. "...\A\" becomes "...\A.xls".
-                bookName = pdffolder.Substring(0, pdffolder.Length - 1)
+                bookName = destfolder.Substring(0, destfolder.Length - 1)
                 bookName &= ".xls"
 
                 '全てを一つのブックのシートに集約して出力する。

@@ -41,20 +41,20 @@ Partial Public Class MainForm
         Dim adapterAcc As New OleDbDataAdapter(cmdAcc)
         Dim tblAcc As New DataTable
         Dim OrderBy As String = ""
-        Dim W_ As String = ""
+        Dim JuniCount As String = ""
         If cbxJuni.Checked = True Then
             ' Rank subquery: counts valid finishers (status 0, non-empty ゴール) in the same race
             ' with a strictly smaller ゴール, and in the same class when ranking per class. Rank is
             ' that count plus one, so ties share a rank and the next rank is skipped: times 30.1,
             ' 30.5, 30.5, 31.0 give ranks 1, 2, 2, 4.
-            W_ = "(SELECT Count(T1.[ゴール]) AS ゴールのカウント FROM 記録マスター AS T1 WHERE (((T1.事由入力ステータス)=0) AND T1.[ゴール]<>'' AND ((T1.UID)=記録マスター.UID) AND ((T1.クラス番号)=記録マスター.クラス番号) AND ((T1.[ゴール])<記録マスター.ゴール)))"
+            JuniCount = "(SELECT Count(T1.[ゴール]) AS ゴールのカウント FROM 記録マスター AS T1 WHERE (((T1.事由入力ステータス)=0) AND T1.[ゴール]<>'' AND ((T1.UID)=記録マスター.UID) AND ((T1.クラス番号)=記録マスター.クラス番号) AND ((T1.[ゴール])<記録マスター.ゴール)))"
             ' Sorts by the result's クラス番号, which the queries with and without the class join
             ' both have, then by ゴール, so each class's ranks run in order. Both the rank and
             ' the sort compare ゴール as text, so they follow time order only while all times share
             ' one width and format.
             OrderBy = "ORDER BY 記録マスター.[クラス番号],記録マスター.[ゴール];"
         Else
-            W_ = "(SELECT Count(T1.[ゴール]) AS ゴールのカウント FROM 記録マスター AS T1 WHERE (((T1.事由入力ステータス)=0) AND T1.[ゴール]<>'' AND ((T1.UID)=記録マスター.UID) AND ((T1.[ゴール])<記録マスター.ゴール)))"
+            JuniCount = "(SELECT Count(T1.[ゴール]) AS ゴールのカウント FROM 記録マスター AS T1 WHERE (((T1.事由入力ステータス)=0) AND T1.[ゴール]<>'' AND ((T1.UID)=記録マスター.UID) AND ((T1.[ゴール])<記録マスター.ゴール)))"
             OrderBy = "ORDER BY 記録マスター.[ゴール];"
         End If
 
@@ -84,14 +84,14 @@ Partial Public Class MainForm
                 ' team row, and the LEFT JOINs keep teams with missing swimmers. The INNER JOIN on
                 ' クラス drops results whose クラス番号 has no class row. クラス名称 comes first, which shifts
                 ' every later column in both the grid and the CSV.
-                cmdAcc.CommandText = "SELECT [クラス].[クラス名称], " & W_ & "+1 AS 順位, '" & strSexJ & "' as 性別, '" & strKyori & "' as 距離, '" & strSyumoku & "' as 種目 ,TRIM(チームマスター.チーム名) AS チーム名, Trim([所属].[所属名]) AS 所属, 記録マスター.[ゴール] AS タイム, 記録マスター.[中間記録] ,TRIM(選手マスター_1.氏名) AS 第一泳者, TRIM(選手マスター_2.氏名) AS 第二泳者, TRIM(選手マスター_3.氏名) AS 第三泳者, TRIM(選手マスター_4.氏名) AS 第四泳者 ,記録マスター.新記録印刷マーク AS 新記録, 記録マスター.中間新記録マーク AS 新記録一泳 ,記録マスター.[エントリータイム],記録マスター.[予選タイム],記録マスター.[ラップ１],記録マスター.[ラップ２],記録マスター.[ラップ３],記録マスター.[リアクション],記録マスター.[引継ぎ１],記録マスター.[引継ぎ２],記録マスター.[引継ぎ３]" & Resultv53 & Seikishozoku &
+                cmdAcc.CommandText = "SELECT [クラス].[クラス名称], " & JuniCount & "+1 AS 順位, '" & strSexJ & "' as 性別, '" & strKyori & "' as 距離, '" & strSyumoku & "' as 種目 ,TRIM(チームマスター.チーム名) AS チーム名, Trim([所属].[所属名]) AS 所属, 記録マスター.[ゴール] AS タイム, 記録マスター.[中間記録] ,TRIM(選手マスター_1.氏名) AS 第一泳者, TRIM(選手マスター_2.氏名) AS 第二泳者, TRIM(選手マスター_3.氏名) AS 第三泳者, TRIM(選手マスター_4.氏名) AS 第四泳者 ,記録マスター.新記録印刷マーク AS 新記録, 記録マスター.中間新記録マーク AS 新記録一泳 ,記録マスター.[エントリータイム],記録マスター.[予選タイム],記録マスター.[ラップ１],記録マスター.[ラップ２],記録マスター.[ラップ３],記録マスター.[リアクション],記録マスター.[引継ぎ１],記録マスター.[引継ぎ２],記録マスター.[引継ぎ３]" & Resultv53 & Seikishozoku &
                     "FROM ((((((チームマスター RIGHT JOIN 記録マスター ON [チームマスター].[チーム番号] = 記録マスター.選手番号) LEFT JOIN 所属 ON [チームマスター].所属番号 = 所属.所属番号) LEFT JOIN 選手マスター AS 選手マスター_1 ON 記録マスター.第１泳者 = 選手マスター_1.選手番号) LEFT JOIN 選手マスター AS 選手マスター_2 ON 記録マスター.第２泳者 = 選手マスター_2.選手番号) LEFT JOIN 選手マスター AS 選手マスター_3 ON 記録マスター.第３泳者 = 選手マスター_3.選手番号) LEFT JOIN 選手マスター AS 選手マスター_4 ON 記録マスター.第４泳者 = 選手マスター_4.選手番号) INNER JOIN クラス ON 記録マスター.[クラス番号] = [クラス].番号 " &
-                    "WHERE (((記録マスター.[ゴール])<>'') AND ((記録マスター.事由入力ステータス)=0) AND ((記録マスター.UID) = " & CStr(stc.Uid) & ") AND " & W_ & "< " & maxj & ") " &
+                    "WHERE (((記録マスター.[ゴール])<>'') AND ((記録マスター.事由入力ステータス)=0) AND ((記録マスター.UID) = " & CStr(stc.Uid) & ") AND " & JuniCount & "< " & maxj & ") " &
                     OrderBy
             Else
-                cmdAcc.CommandText = "SELECT " & W_ & "+1 AS 順位, '" & strSexJ & "' as 性別, '" & strKyori & "' as 距離, '" & strSyumoku & "' as 種目 ,TRIM(チームマスター.チーム名) AS チーム名, Trim([所属].[所属名]) AS 所属, 記録マスター.[ゴール] AS タイム, 記録マスター.[中間記録] ,TRIM(選手マスター_1.氏名) AS 第一泳者, TRIM(選手マスター_2.氏名) AS 第二泳者, TRIM(選手マスター_3.氏名) AS 第三泳者, TRIM(選手マスター_4.氏名) AS 第四泳者 ,記録マスター.新記録印刷マーク AS 新記録, 記録マスター.中間新記録マーク AS 新記録一泳 ,記録マスター.[エントリータイム],記録マスター.[予選タイム],記録マスター.[ラップ１],記録マスター.[ラップ２],記録マスター.[ラップ３],記録マスター.[リアクション],記録マスター.[引継ぎ１],記録マスター.[引継ぎ２],記録マスター.[引継ぎ３]" & Resultv53 & Seikishozoku &
+                cmdAcc.CommandText = "SELECT " & JuniCount & "+1 AS 順位, '" & strSexJ & "' as 性別, '" & strKyori & "' as 距離, '" & strSyumoku & "' as 種目 ,TRIM(チームマスター.チーム名) AS チーム名, Trim([所属].[所属名]) AS 所属, 記録マスター.[ゴール] AS タイム, 記録マスター.[中間記録] ,TRIM(選手マスター_1.氏名) AS 第一泳者, TRIM(選手マスター_2.氏名) AS 第二泳者, TRIM(選手マスター_3.氏名) AS 第三泳者, TRIM(選手マスター_4.氏名) AS 第四泳者 ,記録マスター.新記録印刷マーク AS 新記録, 記録マスター.中間新記録マーク AS 新記録一泳 ,記録マスター.[エントリータイム],記録マスター.[予選タイム],記録マスター.[ラップ１],記録マスター.[ラップ２],記録マスター.[ラップ３],記録マスター.[リアクション],記録マスター.[引継ぎ１],記録マスター.[引継ぎ２],記録マスター.[引継ぎ３]" & Resultv53 & Seikishozoku &
                     "FROM ((((((チームマスター RIGHT JOIN 記録マスター ON [チームマスター].[チーム番号] = 記録マスター.選手番号) LEFT JOIN 所属 ON [チームマスター].所属番号 = 所属.所属番号) LEFT JOIN 選手マスター AS 選手マスター_1 ON 記録マスター.第１泳者 = 選手マスター_1.選手番号) LEFT JOIN 選手マスター AS 選手マスター_2 ON 記録マスター.第２泳者 = 選手マスター_2.選手番号) LEFT JOIN 選手マスター AS 選手マスター_3 ON 記録マスター.第３泳者 = 選手マスター_3.選手番号) LEFT JOIN 選手マスター AS 選手マスター_4 ON 記録マスター.第４泳者 = 選手マスター_4.選手番号) " &
-                    "WHERE (((記録マスター.[ゴール])<>'') AND ((記録マスター.事由入力ステータス)=0) AND ((記録マスター.UID) = " & CStr(stc.Uid) & ") AND " & W_ & "< " & maxj & ") " &
+                    "WHERE (((記録マスター.[ゴール])<>'') AND ((記録マスター.事由入力ステータス)=0) AND ((記録マスター.UID) = " & CStr(stc.Uid) & ") AND " & JuniCount & "< " & maxj & ") " &
                     OrderBy
             End If
 
@@ -153,16 +153,16 @@ Partial Public Class MainForm
             If blnExistClass = True Then
                 ' The INNER JOINs drop results whose swimmer, class or 所属１ has no matching row. 所属
                 ' shows the swimmer's 所属名称１, not the name from the 所属 table.
-                cmdAcc.CommandText = "SELECT [クラス].[クラス名称] ," & W_ & "+1 AS 順位, '" & strSexJ & "' as 性別, '" & strKyori & "' as 距離, '" & strSyumoku & "' as 種目 ,TRIM(選手マスター.氏名) AS 氏名, TRIM(選手マスター.所属名称１) AS 所属, 記録マスター.[ゴール] AS タイム, 記録マスター.新記録印刷マーク AS 新記録, 記録マスター.[中間記録] ,記録マスター.[エントリータイム],記録マスター.[予選タイム],記録マスター.[ラップ１],記録マスター.[ラップ２],記録マスター.[ラップ３],選手マスター.[新日水連コード],選手マスター.[学校],選手マスター.[学年],選手マスター.[生年月日],記録マスター.[リアクション],記録マスター.[引継ぎ１],記録マスター.[引継ぎ２],記録マスター.[引継ぎ３]" & Resultv53 & Seikishozoku &
+                cmdAcc.CommandText = "SELECT [クラス].[クラス名称] ," & JuniCount & "+1 AS 順位, '" & strSexJ & "' as 性別, '" & strKyori & "' as 距離, '" & strSyumoku & "' as 種目 ,TRIM(選手マスター.氏名) AS 氏名, TRIM(選手マスター.所属名称１) AS 所属, 記録マスター.[ゴール] AS タイム, 記録マスター.新記録印刷マーク AS 新記録, 記録マスター.[中間記録] ,記録マスター.[エントリータイム],記録マスター.[予選タイム],記録マスター.[ラップ１],記録マスター.[ラップ２],記録マスター.[ラップ３],選手マスター.[新日水連コード],選手マスター.[学校],選手マスター.[学年],選手マスター.[生年月日],記録マスター.[リアクション],記録マスター.[引継ぎ１],記録マスター.[引継ぎ２],記録マスター.[引継ぎ３]" & Resultv53 & Seikishozoku &
                         "FROM ((記録マスター INNER JOIN 選手マスター ON 記録マスター.選手番号 = 選手マスター.選手番号) INNER JOIN クラス ON 記録マスター.[クラス番号] = [クラス].番号 ) INNER JOIN 所属 ON 選手マスター.所属１ = 所属.所属番号 " &
-                        "WHERE(((記録マスター.UID) = " & CStr(stc.Uid) & ") AND ((記録マスター.事由入力ステータス) = 0) AND ((記録マスター.ゴール) <>'') AND " & W_ & "< " & maxj & ") " &
+                        "WHERE(((記録マスター.UID) = " & CStr(stc.Uid) & ") AND ((記録マスター.事由入力ステータス) = 0) AND ((記録マスター.ゴール) <>'') AND " & JuniCount & "< " & maxj & ") " &
                         OrderBy
 
             Else
                 ' Without the class join, results whose クラス番号 has no class row are kept.
-                cmdAcc.CommandText = "SELECT " & W_ & "+1 AS 順位, '" & strSexJ & "' as 性別, '" & strKyori & "' as 距離, '" & strSyumoku & "' as 種目 ,TRIM(選手マスター.氏名) AS 氏名, TRIM(選手マスター.所属名称１) AS 所属, 記録マスター.[ゴール] AS タイム, 記録マスター.新記録印刷マーク AS 新記録, 記録マスター.[中間記録] ,記録マスター.[エントリータイム],記録マスター.[予選タイム],記録マスター.[ラップ１],記録マスター.[ラップ２],記録マスター.[ラップ３],選手マスター.[新日水連コード],選手マスター.[学校],選手マスター.[学年],選手マスター.[生年月日],記録マスター.[リアクション],記録マスター.[引継ぎ１],記録マスター.[引継ぎ２],記録マスター.[引継ぎ３]" & Resultv53 & Seikishozoku &
+                cmdAcc.CommandText = "SELECT " & JuniCount & "+1 AS 順位, '" & strSexJ & "' as 性別, '" & strKyori & "' as 距離, '" & strSyumoku & "' as 種目 ,TRIM(選手マスター.氏名) AS 氏名, TRIM(選手マスター.所属名称１) AS 所属, 記録マスター.[ゴール] AS タイム, 記録マスター.新記録印刷マーク AS 新記録, 記録マスター.[中間記録] ,記録マスター.[エントリータイム],記録マスター.[予選タイム],記録マスター.[ラップ１],記録マスター.[ラップ２],記録マスター.[ラップ３],選手マスター.[新日水連コード],選手マスター.[学校],選手マスター.[学年],選手マスター.[生年月日],記録マスター.[リアクション],記録マスター.[引継ぎ１],記録マスター.[引継ぎ２],記録マスター.[引継ぎ３]" & Resultv53 & Seikishozoku &
                         "FROM (記録マスター INNER JOIN 選手マスター ON 記録マスター.選手番号 = 選手マスター.選手番号)  INNER JOIN 所属 ON 選手マスター.所属１ = 所属.所属番号 " &
-                        "WHERE(((記録マスター.UID) = " & CStr(stc.Uid) & ") AND ((記録マスター.事由入力ステータス) = 0) AND ((記録マスター.ゴール) <>'') AND " & W_ & "< " & maxj & ") " &
+                        "WHERE(((記録マスター.UID) = " & CStr(stc.Uid) & ") AND ((記録マスター.事由入力ステータス) = 0) AND ((記録マスター.ゴール) <>'') AND " & JuniCount & "< " & maxj & ") " &
                         OrderBy
             End If
 

@@ -21,11 +21,11 @@ Public Class frmSelectMDB
 
     '2009/02/13 追加 13行
     Private Sub btnSelectDirectory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectDirectory.Click
-        Dim bntResult As DialogResult
+        Dim dlgResult As DialogResult
 
         FolderBrowserDialog1.SelectedPath = lblSelectedDirectory.Text
-        bntResult = FolderBrowserDialog1.ShowDialog
-        If bntResult = Windows.Forms.DialogResult.OK Then
+        dlgResult = FolderBrowserDialog1.ShowDialog
+        If dlgResult = Windows.Forms.DialogResult.OK Then
             lblSelectedDirectory.Text = FolderBrowserDialog1.SelectedPath
             My.Settings.ResultFile = FolderBrowserDialog1.SelectedPath
         End If
