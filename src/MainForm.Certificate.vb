@@ -21,15 +21,14 @@ Partial Public Class MainForm
         stcprofork = CType(cmbSelectRace.SelectedItem, ProCmb).Stc
 
         Dim pnum As String = stcprofork.Pnum.ToString
-        Dim pjkubun As String = stcprofork.ClassJ.ToString
         Dim pjsex As String = stcprofork.SexJ
-        Dim pjkyori As String = stcprofork.Kyori.ToString
-        Dim pjsyumoku As String = stcprofork.Syumoku.ToString
+        Dim pjkyori As String = stcprofork.Kyori
+        Dim pjsyumoku As String = stcprofork.Syumoku
         Dim stcfile As String
         If blnExistClass = True Then
-            stcfile = pnum & "_" & dtr.Cells("クラス名称").Value.ToString.Trim & pjsex & pjkyori.ToString.Trim & pjsyumoku
+            stcfile = pnum & "_" & dtr.Cells("クラス名称").Value.ToString.Trim & pjsex & pjkyori.Trim & pjsyumoku
         Else
-            stcfile = pnum & "_" & pjsex & pjkyori.ToString.Trim & pjsyumoku
+            stcfile = pnum & "_" & pjsex & pjkyori.Trim & pjsyumoku
         End If
 
         ' One folder per affiliation or per race, or the save folder itself, as chosen.
@@ -334,7 +333,7 @@ Partial Public Class MainForm
             Try
                 ' xlPart replaces the key wherever it appears inside a cell, so one cell can mix
                 ' fixed wording with several placeholders.
-                g_ws.Cells.Replace(rcItem.Key.ToString, valrep, Excel.XlLookAt.xlPart)
+                g_ws.Cells.Replace(rcItem.Key, valrep, Excel.XlLookAt.xlPart)
             Catch ex As Exception
 
             End Try
@@ -382,7 +381,7 @@ Partial Public Class MainForm
             If rdExExcel.Checked = True Then
 
                 Dim wb As Excel.Workbook = ExApp.Workbooks.Add
-                Dim sheet As Excel.Worksheet = New Excel.Worksheet
+                Dim sheet As Excel.Worksheet
                 Dim objSheet As Excel.Worksheet
                 Dim ExistBook As Boolean = True
 
@@ -395,7 +394,6 @@ Partial Public Class MainForm
                 '全てを一つのブックのシートに集約して出力する。
                 '各自シートにコピー
 
-                Dim sheets As Excel.Sheets = wb.Sheets
                 Dim sheetName As String
                 ' ExistBook is True only for a freshly added workbook. When the file already
                 ' exists it is opened instead, and the added workbook stays open until the closing

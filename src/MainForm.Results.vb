@@ -22,7 +22,7 @@ Partial Public Class MainForm
 
     Private Sub dgv_Update()
         Dim ConAcc As New OleDbConnection
-        Dim cmdAcc As New OleDbCommand
+        Dim cmdAcc As OleDbCommand
         Dim maxj As Integer
         ' "∞" means no limit. 1000 acts as the cap, so only a race with more than 1000 ranked
         ' finishers would be cut. Any other text must be a whole number, or CInt throws.
@@ -73,9 +73,9 @@ Partial Public Class MainForm
 
         ' Single quotes are doubled so these values sit inside the quoted SQL literals below
         ' without ending them early.
-        Dim strSexJ As String = Replace(CStr(stc.SexJ), "'", "''")
-        Dim strKyori As String = Replace(CStr(stc.Kyori), "'", "''")
-        Dim strSyumoku As String = Replace(CStr(stc.Syumoku), "'", "''")
+        Dim strSexJ As String = Replace(stc.SexJ, "'", "''")
+        Dim strKyori As String = Replace(stc.Kyori, "'", "''")
+        Dim strSyumoku As String = Replace(stc.Syumoku, "'", "''")
 
         If stc.blnRelay = True Then
             If blnExistClass = True Then
@@ -299,7 +299,6 @@ Partial Public Class MainForm
                             Dim stc As stcProgram = selectCmb.Stc
                             Dim dt As DataTable = CType(dgv.DataSource, DataTable)
                             Dim colCount As Integer = dt.Columns.Count
-                            Dim colCountMin1 As Integer = colCount - 1
                             ' Called for every race, but it writes only the first time for each file.
                             WriteHedder(stc, colCount, srK, srR, dt)
                             For Each dgvrow As DataGridViewRow In dgv.Rows
@@ -317,10 +316,7 @@ Partial Public Class MainForm
 
                         Dim dt As DataTable = CType(dgv.DataSource, DataTable)
                         Dim colCount As Integer = dt.Columns.Count
-                        Dim colCountMin1 As Integer = colCount - 1
                         WriteHedder(stc, colCount, srK, srR, dt)
-                        selectCmb = CType(cmbSelectRace.SelectedItem, ProCmb)
-                        stc = selectCmb.Stc
                         For Each dgvrow As DataGridViewRow In dgv.Rows
                             If stc.blnRelay = True Then
                                 WriteCSV(srR, dgvrow, colCount)
@@ -335,10 +331,7 @@ Partial Public Class MainForm
 
                         Dim dt As DataTable = CType(dgv.DataSource, DataTable)
                         Dim colCount As Integer = dt.Columns.Count
-                        Dim colCountMin1 As Integer = colCount - 1
                         WriteHedder(stc, colCount, srK, srR, dt)
-                        selectCmb = CType(cmbSelectRace.SelectedItem, ProCmb)
-                        stc = selectCmb.Stc
                         ' SelectedRows come in the collection's order, which is not necessarily rank
                         ' order.
                         For Each dgvrow As DataGridViewRow In dgv.SelectedRows
@@ -444,9 +437,7 @@ Partial Public Class MainForm
 
     End Sub
     Private Sub btnMakePdf_Click(sender As Object, e As EventArgs) Handles btnMakePdf.Click
-        Dim blnPrev As Boolean
-        blnPrev = False
-        MakeEXE(blnPrev)
+        MakeEXE(False)
 
     End Sub
 

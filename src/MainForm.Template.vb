@@ -1,8 +1,6 @@
 Option Explicit On
 
 Imports System.Data.OleDb
-Imports System.Threading
-Imports ExcelApp = Microsoft.Office.Interop.Excel.Application
 Imports EX = Microsoft.Office.Interop.Excel
 
 Partial Public Class MainForm
@@ -70,7 +68,6 @@ Partial Public Class MainForm
                         ExWorkSheet_K = CType(ExWorkBook.Worksheets(lblKSheet.Text), EX.Worksheet)
                 End Select
                 Dim dstr As String = ""
-                Dim rstr As String = ""
 
                 'スプレッドシートをスキャンして対象となるセルの一覧を作る
                 Dim rcItem As stcRC

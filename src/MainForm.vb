@@ -500,7 +500,7 @@ Partial Public Class MainForm
     Private Sub cmbSelectUpdate()
 
         Dim cn As New OleDb.OleDbConnection
-        Dim cm As New OleDb.OleDbCommand
+        Dim cm As OleDb.OleDbCommand
         cn.ConnectionString =
             "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & My.Settings.ResultDataFileName &
             ";Persist Security Info=False"
@@ -617,7 +617,7 @@ Partial Public Class MainForm
                 stc.Pnum = .Item("競技番号")
                 stc.Kumisuu = .Item("組")
 
-                stc.blnRelay = If(.Item("種目").ToString.Contains("リレー"), True, False)
+                stc.blnRelay = .Item("種目").ToString.Contains("リレー")
 
                 ' Any relay not named as a medley is shown under the single name フリーリレー, whatever
                 ' its stored 種目 text says.
@@ -659,11 +659,11 @@ Partial Public Class MainForm
                 ' fall within that array's bounds.
                 stc.SexJ = strSex(stc.SexN)
                 stc.Yoketu = .Item("予決")
-                stc.blnYosen = If(.Item("予決").ToString.Contains("予選"), True, False)
-                stc.blnTime = If(.Item("予決").ToString.Contains("タイム決勝"), True, False)
+                stc.blnYosen = .Item("予決").ToString.Contains("予選")
+                stc.blnTime = .Item("予決").ToString.Contains("タイム決勝")
                 ' This is also True for タイム決勝, because that text contains 決勝. A タイム決勝 race
                 ' therefore has both blnTime and blnKessyou set.
-                stc.blnKessyou = If(.Item("予決").ToString.Contains("決勝"), True, False)
+                stc.blnKessyou = .Item("予決").ToString.Contains("決勝")
                 stc.Time = If(IsDBNull(.Item("時間")), "", .Item("時間"))
                 stc.RDate = CType("#" & .Item("日付").ToString & "#", Date)
                 strRace = "No." & CStr(stc.Pnum) & " " & SyounenAB(stc.ClassJ, stc.SexJ) & " " & stc.Kyori & stc.Syumoku & " " & stc.Yoketu

@@ -8,11 +8,9 @@ Public Class SwimLap
     '      引数で、100m50.7 のラップタイムを渡すとラップタイムを 
     '      文字列で返してくれる。MMDDSC型式で返す
     '         MM:分、DD:秒、S:秒の10分の１、C;秒の100分の１
-    Dim _lp() As String
     Private _Lap As Hashtable
 
     Public Sub New(ByVal Lap1 As String, ByVal Lap2 As String, ByVal Lap3 As String)
-        ReDim _lp(60) '  メートル単位のデータ格納配列
         _Lap = New Hashtable()
 
         Dim i As Integer

@@ -1,6 +1,5 @@
 Imports Microsoft.Office.Interop
 Imports Microsoft.Office.Interop.Excel
-Imports System.Runtime.InteropServices
 
 Public Class dlgHowTo
 
@@ -21,7 +20,6 @@ Public Class dlgHowTo
         Dim xlSheets As Microsoft.Office.Interop.Excel.Sheets
         Dim xlSheet As Microsoft.Office.Interop.Excel.Worksheet
         Dim xlCell As Microsoft.Office.Interop.Excel.Range
-        Dim xlBorder As Microsoft.Office.Interop.Excel.Borders
 
 
         'オブジェクト生成
@@ -75,8 +73,6 @@ Public Class dlgHowTo
         ' Row 2 stays blank under the title. Keys go in column A and explanations in column C.
         intI = 3
         For Each stcRC As MainForm.stcRC In MainForm.stcKey
-            Dim strKey As String
-            strKey = stcRC.Key
             xlCell = xlSheet.Cells(intI, 1)
             xlCell.Value = stcRC.Key
 

@@ -53,7 +53,7 @@ Public Class frmSelectMDB
         Dim dat As Integer
         Dim cn As New OleDbConnection
         Dim dr As OleDbDataReader
-        Dim com As New OleDbCommand
+        Dim com As OleDbCommand
         Dim myMDB As String
         Dim SearchStr As String
 
@@ -111,7 +111,6 @@ Public Class frmSelectMDB
         ByVal e As System.Windows.Forms.MouseEventArgs) _
         Handles DataGridView1.MouseDoubleClick
 
-        Dim ht As DataGridView.HitTestInfo = DataGridView1.HitTest(e.X, e.Y)
         If DataGridView1.CurrentRow Is Nothing Then
             Exit Sub
         End If

@@ -21,9 +21,6 @@ Namespace Microsoft.Office.Interop.Excel
         xlTypePDF = 0
     End Enum
 
-    Public Class Borders
-    End Class
-
     Public Class Application
         Public ReadOnly Property Workbooks As New Workbooks
         Public Property DisplayAlerts As Boolean = True
