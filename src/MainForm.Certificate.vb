@@ -457,12 +457,12 @@ Partial Public Class MainForm
                 ' With alerts off, SaveAs overwrites an existing file of the same name without
                 ' prompting.
                 ExApp.DisplayAlerts = False
-                ' Version 12 and later need file format 56 (xlExcel8) so that the .xls content
+                ' Version 12 and later need file format xlExcel8 so that the .xls content
                 ' matches its extension. Earlier versions save .xls by default.
                 If CInt(ExApp.Version) < 12 Then
                     wb.SaveAs(bookName)
                 Else
-                    wb.SaveAs(bookName, 56)
+                    wb.SaveAs(bookName, Excel.XlFileFormat.xlExcel8)
                 End If
 
                 wb.Close()

@@ -213,12 +213,12 @@ Partial Public Class MainForm
 
             ' Alerts are off so an existing file at tempFileName is overwritten without a prompt.
             ' Excel older than version 12 saves in its default format, and later versions pass
-            ' FileFormat 56.
+            ' FileFormat xlExcel8.
             ExApp.DisplayAlerts = False
             If CType(ExApp.Version, Integer) < 12 Then
                 ExWorkBook.SaveAs(tempFileName)
             Else
-                ExWorkBook.SaveAs(tempFileName, FileFormat:=56)
+                ExWorkBook.SaveAs(tempFileName, FileFormat:=EX.XlFileFormat.xlExcel8)
             End If
             ExWorkBook.Close()
             ExWorkBook = Nothing

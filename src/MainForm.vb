@@ -80,7 +80,7 @@ Partial Public Class MainForm
         ReDim ClassName(255)
         ' 性別コード 1:男子 2:女子 3:混合
         strSex = New String() {"", "男子", "女子", "混合"}
-        ' ひな型の作業用コピー(SaveAs は FileFormat 56 の .xls)
+        ' ひな型の作業用コピー(SaveAs は FileFormat xlExcel8 の .xls)
         tempFileName = System.IO.Path.Combine(System.IO.Path.GetTempPath, "競技結果差込印刷_ひな型.xls")
     End Sub
 

@@ -17,6 +17,10 @@ Namespace Microsoft.Office.Interop.Excel
         xlNext = 1
     End Enum
 
+    Public Enum XlFileFormat
+        xlExcel8 = 56
+    End Enum
+
     Public Enum XlFixedFormatType
         xlTypePDF = 0
     End Enum
@@ -98,9 +102,9 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
-        ' FileFormat 56 (xlExcel8) or a name ending in .xls writes .xls; anything else .xlsx.
+        ' FileFormat xlExcel8 or a name ending in .xls writes .xls; anything else .xlsx.
         Public Sub SaveAs(ByVal Filename As String, Optional ByVal FileFormat As Object = Nothing)
-            Dim blnXls As Boolean = (FileFormat IsNot Nothing AndAlso CInt(FileFormat) = 56) OrElse
+            Dim blnXls As Boolean = (FileFormat IsNot Nothing AndAlso CInt(FileFormat) = XlFileFormat.xlExcel8) OrElse
                 Filename.EndsWith(".xls", StringComparison.OrdinalIgnoreCase)
             Dim wb As IWorkbook
             If blnXls Then
